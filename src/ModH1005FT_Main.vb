@@ -511,4 +511,107 @@ Module ModH1005FT_Main
     Public gPara取得T(60) As mFrmモニター明細.取得項目     '（トラン系）
     '実績日付
     Public 実績日付(12) As 実績Date
+
+    '----起動処理----
+    ''' <summary>
+    ''' 起動：H1005FT.exe クレジット|明細 顧客番号
+    ''' </summary>
+    Public Sub Main(ByVal args() As String)
+        Dim lng顧客 As Long
+        If args.Length < 2 OrElse (args(0) <> "クレジット" AndAlso args(0) <> "明細") OrElse Not Long.TryParse(args(1), lng顧客) Then
+            Console.Error.WriteLine("使い方: H1005FT.exe クレジット|明細 顧客番号")
+            Exit Sub
+        End If
+        Application.EnableVisualStyles()
+        Call subH1005FT_初期設定(AppDomain.CurrentDomain.SetupInformation.ConfigurationFile)
+        Application.Run(fncH1005FT_画面(args(0), lng顧客))
+    End Sub
+
+    ''' <summary>
+    ''' 設定ファイル（appSettings）を読み、データベースを開いて共通クラスに渡し、マスターを読み込む。
+    ''' 設定ファイル内の相対パスは設定ファイルの場所から。
+    ''' </summary>
+    Public Sub subH1005FT_初期設定(ByVal strConfig As String)
+        Dim strDir As String = IO.Path.GetDirectoryName(IO.Path.GetFullPath(strConfig))
+        Dim cfgMap As New System.Configuration.ExeConfigurationFileMap With {.ExeConfigFilename = strConfig}
+        Dim cfgSet As System.Configuration.KeyValueConfigurationCollection = System.Configuration.ConfigurationManager.OpenMappedExeConfiguration(cfgMap, System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings
+
+        gintIni会社 = CInt(cfgSet("会社").Value)
+        gintIni処理店舗 = CInt(cfgSet("処理店舗").Value)
+        glngIni担当者 = CLng(cfgSet("担当者").Value)
+        gstrIniプリンター = cfgSet("プリンター").Value
+        gstrIniPDF_PATH = IO.Path.Combine(strDir, cfgSet("PDF_PATH").Value)
+        gstrIniLOG_PATH = IO.Path.Combine(strDir, cfgSet("LOG_PATH").Value)
+        gstrIniLOG = cfgSet("LOG").Value
+        gintIni週開始曜日 = CInt(cfgSet("週開始曜日").Value)
+        gintSTART_Date = CInt(If(cfgSet("業務日付").Value = "", Format(Today, "yyyyMMdd"), cfgSet("業務日付").Value))
+        gint期首 = CInt(cfgSet("期首").Value)
+        gstrIniオラクル = IO.Path.Combine(strDir, cfgSet("オラクル").Value)
+        gobjCommDB.Xml初期設定.Xml画面解像度 = CInt(cfgSet("画面解像度").Value)
+        gobjCommDB.mstrLOG_File = IO.Path.Combine(gstrIniLOG_PATH, gstrIniLOG)
+
+        'データベース接続
+        gcnnMate.ConnectionString = "Data Source=" & gstrIniオラクル
+        gcnnMate.Open()
+        gobjCommDB.mcnnMate = gcnnMate
+        gFrmモニタ.gcnnMate = gcnnMate
+        gFrmモニタ.gobjCommDB = gobjCommDB
+        gobjTenpo.mcnnMate = gcnnMate
+        gobjTanto.mcnnMate = gcnnMate
+        gobjBumon.mcnnMate = gcnnMate
+        gobjMaker.mcnnMate = gcnnMate
+        gobjSName.mcnnMate = gcnnMate
+        gobjKmf.mcnnMate = gcnnMate
+        gobjSyohn.mcnnMate = gcnnMate
+
+        'マスター読込（名称検索の Rows.Find 用に CD を主キーに）
+        gobjSName.mintKaisya = gintIni会社
+        gdtbTenpo = gobjTenpo.fncTenpo_Table()
+        gdtbTanto = gobjTanto.fncTanto_Table()
+        gdtbBumon = gobjBumon.fncBumon_Table()
+        gdtbMaker = gobjMaker.fncMaker_Table()
+        gdtbColor = gobjSName.fncSname_Table(8)
+        gdtbSize = gobjSName.fncSname_Table(6)
+        For Each dtb As DataTable In New DataTable() {gdtbTenpo, gdtbTanto, gdtbBumon, gdtbMaker, gdtbColor, gdtbSize}
+            dtb.PrimaryKey = New DataColumn() {dtb.Columns("CD")}
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 顧客番号の画面（クレジット / 明細）を作る。明細は顧客の売上明細を検索して渡す。
+    ''' </summary>
+    Public Function fncH1005FT_画面(ByVal str画面 As String, ByVal lng顧客 As Long) As Form
+        Dim str顧客名 As String = ""
+        With gobjKmf
+            .mintKaisya = gintIni会社
+            .mlngCd = lng顧客
+            If .fncKmf_Check() Then str顧客名 = .mstrKmf_Name
+        End With
+
+        If str画面 = "クレジット" Then
+            Dim frmCredit As New FrmH1005FT_クレジット(gobjCommDB)
+            frmCredit.lbl顧客.Text = CStr(lng顧客)
+            frmCredit.lbl顧客名Value.Text = str顧客名
+            frmCredit.txt期間From.Text = Format(gint期首, "0000/00/00")
+            frmCredit.txt期間To.Text = Format(gintSTART_Date, "0000/00/00")
+            Return frmCredit
+        End If
+
+        With gFrmモニタ
+            Call .subPara_new()
+            .gintTABLE = 34
+            .gblnGeT明細 = True
+            .WindowState = FormWindowState.Minimized
+            .gPara基本(12).blnWhereFlag = True
+            .gPara基本(12).lngFrom = lng顧客
+            .gPara基本(12).lngTo = lng顧客
+            .ShowDialog()
+            gdtb売上履歴 = .gdtbOutTableM
+        End With
+        Dim frmMeisai As New FrmH1005FT_明細
+        frmMeisai.明細 = gdtb売上履歴
+        frmMeisai.lbl顧客.Text = CStr(lng顧客)
+        frmMeisai.lbl顧客名Value.Text = str顧客名
+        Return frmMeisai
+    End Function
 End Module
