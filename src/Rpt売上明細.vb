@@ -15,9 +15,9 @@ Public Class Rpt売上明細
         'ページヘッダー（位置・大きさはインチ）
         Me.PageHeader.Height = 0.75!
         Me.PageHeader.Controls.Add(New AR.Label With {.Text = "売上明細一覧", .Left = 0!, .Top = 0!, .Width = 4.0!, .Height = 0.35!, .Font = New Font("ＭＳ ゴシック", 14.0!, FontStyle.Bold)})
-        Me.PageHeader.Controls.Add(New AR.Label With {.Text = "買上日付", .Left = 0!, .Top = 0.5!, .Width = 0.85!, .Height = 0.22!})
-        Me.PageHeader.Controls.Add(New AR.Label With {.Text = "店舗", .Left = 0.85!, .Top = 0.5!, .Width = 0.9!, .Height = 0.22!})
-        Me.PageHeader.Controls.Add(New AR.Label With {.Text = "担当", .Left = 1.75!, .Top = 0.5!, .Width = 0.8!, .Height = 0.22!})
+        Me.PageHeader.Controls.Add(New AR.Label With {.Text = "買上日付", .Left = 0!, .Top = 0.5!, .Width = 0.95!, .Height = 0.22!})
+        Me.PageHeader.Controls.Add(New AR.Label With {.Text = "店舗", .Left = 0.95!, .Top = 0.5!, .Width = 0.85!, .Height = 0.22!})
+        Me.PageHeader.Controls.Add(New AR.Label With {.Text = "担当", .Left = 1.8!, .Top = 0.5!, .Width = 0.75!, .Height = 0.22!})
         Me.PageHeader.Controls.Add(New AR.Label With {.Text = "区分", .Left = 2.55!, .Top = 0.5!, .Width = 0.45!, .Height = 0.22!})
         Me.PageHeader.Controls.Add(New AR.Label With {.Text = "部門", .Left = 3.0!, .Top = 0.5!, .Width = 0.8!, .Height = 0.22!})
         Me.PageHeader.Controls.Add(New AR.Label With {.Text = "メーカー", .Left = 3.8!, .Top = 0.5!, .Width = 0.8!, .Height = 0.22!})
@@ -32,9 +32,9 @@ Public Class Rpt売上明細
 
         '明細
         Me.Detail.Height = 0.22!
-        Me.Detail.Controls.Add(New AR.TextBox With {.DataField = "SDATE", .Left = 0!, .Top = 0!, .Width = 0.85!, .Height = 0.22!})
-        Me.Detail.Controls.Add(New AR.TextBox With {.DataField = "TENPOnm", .Left = 0.85!, .Top = 0!, .Width = 0.9!, .Height = 0.22!})
-        Me.Detail.Controls.Add(New AR.TextBox With {.DataField = "TANTOnm", .Left = 1.75!, .Top = 0!, .Width = 0.8!, .Height = 0.22!})
+        Me.Detail.Controls.Add(New AR.TextBox With {.DataField = "SDATE", .Left = 0!, .Top = 0!, .Width = 0.95!, .Height = 0.22!})
+        Me.Detail.Controls.Add(New AR.TextBox With {.DataField = "TENPOnm", .Left = 0.95!, .Top = 0!, .Width = 0.85!, .Height = 0.22!})
+        Me.Detail.Controls.Add(New AR.TextBox With {.DataField = "TANTOnm", .Left = 1.8!, .Top = 0!, .Width = 0.75!, .Height = 0.22!})
         Me.Detail.Controls.Add(New AR.TextBox With {.DataField = "KUBN", .Left = 2.55!, .Top = 0!, .Width = 0.45!, .Height = 0.22!})
         Me.Detail.Controls.Add(New AR.TextBox With {.DataField = "BUMONNM", .Left = 3.0!, .Top = 0!, .Width = 0.8!, .Height = 0.22!})
         Me.Detail.Controls.Add(New AR.TextBox With {.DataField = "MAKERnm", .Left = 3.8!, .Top = 0!, .Width = 0.8!, .Height = 0.22!})

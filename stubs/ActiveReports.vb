@@ -67,14 +67,28 @@ Namespace GrapeCity.ActiveReports
         Friend Const MARGIN As Single = 0.4!
         Public ReadOnly Items As New List(Of SectionPageItem)
 
-        Friend Sub subDraw(ByVal g As Graphics)
-            g.PageUnit = GraphicsUnit.Inch
+        Private Shared ReadOnly mgrpMeasure As Graphics = Graphics.FromImage(New Bitmap(1, 1))
+
+        'sngScale：描画単位の1インチあたりの数（画像はdpi、印刷は1/100インチ単位で100）
+        '（Mono の印刷では枠指定の DrawString が描かれないため、位置指定で描き、枠に収まらない文字は末尾を「…」に）
+        Friend Sub subDraw(ByVal g As Graphics, ByVal sngScale As Single)
             For Each it As SectionPageItem In Items
-                Using sf As New StringFormat With {.Alignment = it.Alignment, .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.Character, .FormatFlags = StringFormatFlags.NoWrap}
-                    g.DrawString(it.Text, it.Font, Brushes.Black, it.Bounds, sf)
-                End Using
+                Dim strText As String = it.Text
+                Dim sz As SizeF = fncSize(strText, it.Font)
+                Do While sz.Width > it.Bounds.Width AndAlso strText.Length > 1
+                    strText = strText.Substring(0, strText.Length - 2) & "…"
+                    sz = fncSize(strText, it.Font)
+                Loop
+                g.DrawString(strText, it.Font, Brushes.Black, If(it.Alignment = StringAlignment.Far, it.Bounds.Right - sz.Width, it.Bounds.X) * sngScale,
+                             (it.Bounds.Y + (it.Bounds.Height - sz.Height) / 2) * sngScale)
             Next
         End Sub
+
+        '文字の大きさ（インチ）
+        Private Shared Function fncSize(ByVal strText As String, ByVal fnt As Font) As SizeF
+            Dim sz As SizeF = mgrpMeasure.MeasureString(strText, fnt)
+            Return New SizeF(sz.Width / mgrpMeasure.DpiX, sz.Height / mgrpMeasure.DpiY)
+        End Function
     End Class
 
     Public Class SectionPageItem
@@ -118,7 +132,10 @@ Namespace GrapeCity.ActiveReports
         End Sub
 
         Protected Overrides Sub OnPrintPage(ByVal e As PrintPageEventArgs)
-            mdoc.Pages(mintPage).subDraw(e.Graphics)
+            'Mono の印刷（CUPS）では Display 単位の1が1ポイントになるため、1/100 インチに縮めて描く
+            e.Graphics.PageUnit = GraphicsUnit.Display
+            e.Graphics.ScaleTransform(0.72!, 0.72!)
+            mdoc.Pages(mintPage).subDraw(e.Graphics, 100)
             mintPage += 1
             e.HasMorePages = mintPage < mintLast
             MyBase.OnPrintPage(e)
@@ -212,12 +229,14 @@ Namespace GrapeCity.ActiveReports.Viewer.Win
                 bmp.SetResolution(sngDpi, sngDpi)
                 Using g As Graphics = Graphics.FromImage(bmp)
                     g.Clear(Color.White)
-                    pg.subDraw(g)
+                    pg.subDraw(g, sngDpi)
                 End Using
                 Dim pic As New PictureBox With {.Image = bmp, .SizeMode = PictureBoxSizeMode.AutoSize, .Margin = New Padding(8)}
                 AddHandler pic.Click, Sub() Focus()
                 mpnlPages.Controls.Add(pic)
             Next
+            '表示し直したら画面全体を再描画させる
+            FindForm()?.Invalidate(True)
         End Sub
     End Class
 
