@@ -6,7 +6,7 @@ Namespace FrmMCalendar
     Public Class mFrmMCalendar
         Inherits Form
 
-        Public WithEvents mclMCalender1 As New MonthCalendar With {.MaxSelectionCount = 1}
+        Public WithEvents mclMCalender1 As New MonthCalendar With {.MaxSelectionCount = 1, .Font = New Font("MS UI Gothic", 8.0!)}
         Public mblnOutFlag As Boolean
         Public mdtmOutDate As Date
 
@@ -16,6 +16,12 @@ Namespace FrmMCalendar
             KeyPreview = True
             Controls.Add(mclMCalender1)
             ClientSize = mclMCalender1.Size
+        End Sub
+
+        '呼び出し側が設定した日付（SelectionEnd）の月を表示する
+        Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+            mclMCalender1.SetDate(mclMCalender1.SelectionEnd)
+            MyBase.OnLoad(e)
         End Sub
 
         Private Sub mclMCalender1_DateSelected(ByVal sender As Object, ByVal e As DateRangeEventArgs) Handles mclMCalender1.DateSelected

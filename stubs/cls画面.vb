@@ -16,7 +16,7 @@ Namespace cls画面
                 Case Is <= 1024
                     PintStartPosition = 1 : PintFrmWidth = 1024 : PintFrmHeight = 738 : PdecZoom = 0.75D
                 Case Is <= 1280
-                    PintStartPosition = 0 : PintFrmWidth = 1260 : PintFrmHeight = 980 : PdecZoom = 1D
+                    PintStartPosition = 0 : PintFrmWidth = 1200 : PintFrmHeight = 900 : PdecZoom = 1D
                 Case Else
                     PintStartPosition = 0 : PintFrmWidth = 1600 : PintFrmHeight = 1040 : PdecZoom = 1.25D
             End Select
