@@ -292,6 +292,7 @@ Public Class FrmH1005FT_クレジット
 
         End Select
 
+        frmPrintDemo.Dispose()
         frmPrintDemo = Nothing
         e = 0
 
@@ -507,6 +508,7 @@ Public Class FrmH1005FT_クレジット
     End Function
 
     Private Sub FrmH1005FT_クレジット_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        mFrmモニタ.Dispose()
         mFrmモニタ = Nothing
     End Sub
     Private Function ShowCalender(ByVal fromto As FromToDate) As Boolean
@@ -548,8 +550,8 @@ Public Class FrmH1005FT_クレジット
             CalFrm.Top = Me.PointToScreen(cbo.Location).Y
             CalFrm.Left = Me.PointToScreen(cbo.Location).X
             ' Text that does not form a date opens the calendar on gintSTART_Date instead.
-            If IsDate(Format(CInt(Replace(txt.Text, "/", "")), "0000/00/00")) = True Then
-                CalFrm.mclMCalender1.SelectionEnd = Format(CInt(Replace(txt.Text, "/", "")), "0000/00/00")
+            If IsDate(Format(Val(Replace(txt.Text, "/", "")), "0000/00/00")) = True Then
+                CalFrm.mclMCalender1.SelectionEnd = Format(Val(Replace(txt.Text, "/", "")), "0000/00/00")
             Else
                 CalFrm.mclMCalender1.SelectionEnd = Format(gintSTART_Date, "0000/00/00") '■システム日付ではなく業務日付
             End If
@@ -569,6 +571,7 @@ Public Class FrmH1005FT_クレジット
             Me.SelectNextControl(txt, True, True, True, True)
 
         End With
+        CalFrm.Dispose()
         CalFrm = Nothing
         Me.Refresh()
 

@@ -169,6 +169,7 @@ Public Class FrmH1005FT_明細
 
         End Select
 
+        frmRptPrintMW.Dispose()
         frmRptPrintMW = Nothing
         e = 0
     End Sub

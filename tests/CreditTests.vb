@@ -70,7 +70,7 @@ Public Class CreditTests
     End Sub
 
     <Fact>
-    Public Sub 期間入力_空欄は初期値_FromがToより後はメッセージ16_数値でない値はそのまま()
+    Public Sub 期間入力_空欄は初期値_FromがToより後はメッセージ16_数値でない値はそのまま_カレンダーは業務日付で開く()
         subUI(Sub()
                   subSetup(fncMasterDB())
                   Using frm As FrmH1005FT_クレジット = fncShow(CType(fncH1005FT_画面("クレジット", 1001), FrmH1005FT_クレジット))
@@ -93,6 +93,22 @@ Public Class CreditTests
                       subLeave(frm.txt期間To)
                       Assert.True(frm.txt期間To.NnsErrValue)
                       Assert.Equal("ABC", frm.txt期間To.Text)
+
+                      '入力中の欄が数値でなくても、カレンダーは業務日付の月で開く
+                      Dim dtmCal As Date = Nothing
+                      Using tmr As New Timer With {.Interval = 100}
+                          AddHandler tmr.Tick, Sub()
+                                                   Dim cal As FrmMCalendar.mFrmMCalendar = Application.OpenForms.OfType(Of FrmMCalendar.mFrmMCalendar).FirstOrDefault
+                                                   If cal Is Nothing Then Return
+                                                   tmr.Stop()
+                                                   dtmCal = cal.mclMCalender1.SelectionEnd
+                                                   cal.Close()
+                                               End Sub
+                          tmr.Start()
+                          frm.txt期間From.Text = "ABC"
+                          GetType(TextBox).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.txt期間From, {EventArgs.Empty})
+                      End Using
+                      Assert.Equal(#12/16/2026#, dtmCal.Date)
                   End Using
               End Sub)
     End Sub
