@@ -22,7 +22,7 @@ Partial Class FrmH1005FT_クレジット
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim DataGridViewCellStyle指定日 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
         Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
         Me.lbl顧客番号 = New System.Windows.Forms.Label
         Me.lbl顧客名Value = New System.Windows.Forms.Label
@@ -221,14 +221,14 @@ Partial Class FrmH1005FT_クレジット
         Me.DgvCredit.AllowUserToDeleteRows = False
         Me.DgvCredit.AllowUserToResizeRows = False
         Me.DgvCredit.BackgroundColor = System.Drawing.Color.White
-        DataGridViewCellStyle指定日.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
-        DataGridViewCellStyle指定日.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer))
-        DataGridViewCellStyle指定日.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        DataGridViewCellStyle指定日.ForeColor = System.Drawing.Color.White
-        DataGridViewCellStyle指定日.SelectionBackColor = System.Drawing.SystemColors.Highlight
-        DataGridViewCellStyle指定日.SelectionForeColor = System.Drawing.SystemColors.HighlightText
-        DataGridViewCellStyle指定日.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
-        Me.DgvCredit.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle指定日
+        DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle2.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer))
+        DataGridViewCellStyle2.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        DataGridViewCellStyle2.ForeColor = System.Drawing.Color.White
+        DataGridViewCellStyle2.SelectionBackColor = System.Drawing.SystemColors.Highlight
+        DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.DgvCredit.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.DgvCredit.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
         Me.DgvCredit.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.S_DATE, Me.KUBN, Me.TENPO, Me.TENPO_NM, Me.TANTO, Me.TANTO_NM, Me.BUNGAKU, Me.KAISU, Me.GAKU, Me.CREDIT_FIRM, Me.LAST_MONTH, Me.Type})
         Me.DgvCredit.Location = New System.Drawing.Point(0, 44)
