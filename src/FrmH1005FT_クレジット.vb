@@ -254,7 +254,7 @@ Public Class FrmH1005FT_クレジット
         ' The report is built from the table as it is when the key is pressed, for every key
         ' including F1 and F12.
         PrintData = New Rptクレジット(dtbCredit)
-        frmPrintDemo = New mFrmRptPrint(CType(PrintData, SectionReport))
+        frmPrintDemo = New mFrmRptPrint(PrintData)
 
 
         Select Case e
@@ -462,7 +462,6 @@ Public Class FrmH1005FT_クレジット
         gobjCommDB.mstrCSV_Write_Filter_Chk = ".PDF"
 
         Call gobjCommDB.pfcCSV_Write_Main()
-        Dim strFILE_NAME As String = gobjCommDB.mstrCSV_Write_File_Name
         intRet = gobjCommDB.mintCSV_Write_Status
 
         ' Status 0 is reported as completed, 1 and 2 get their own messages, and anything else

@@ -70,9 +70,6 @@ Public Class FrmH1005FT_明細
     '　処理概要　アクティブ処理
     '****************************************************************
     Private Sub FrmH1005FT_明細_Shown(sender As Object, e As EventArgs) Handles Me.Shown
-        Dim strSortKey As String
-        strSortKey = "SDATE desc , TENPO, TANTO, KUBN, REGNO, DENP, GYO, JAN"
-
         'cntFkeyPanel初期処理
         CntFP863.mcntFP_Init()
 
@@ -351,9 +348,6 @@ Public Class FrmH1005FT_明細
         gobjCommDB.mstrCSV_Write_Filter_Chk = ".PDF"
 
         gobjCommDB.pfcCSV_Write_Main()
-
-        Dim strFileName As String
-        strFileName = gobjCommDB.mstrCSV_Write_File_Name
 
         ' Status 0 means written and 2 means cancelled. Every status only sets a footer message,
         ' and only when FncGET_MSG finds one.
