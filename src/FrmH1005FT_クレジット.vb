@@ -189,39 +189,39 @@ Public Class FrmH1005FT_クレジット
         CntFP863.mcntFPintF_FUNC(0) = True
 
         '   F1   戻る      0
-        CntFP863.mcntFPintF_FUNC(1) = True
-        CntFP863.mcntFPstrL_NAME(1) = "F1"
-        CntFP863.mcntFPstrB_NAME(1) = "戻る"
-        CntFP863.mcntFPcolBColor(1) = System.Drawing.Color.LightCoral
-        CntFP863.mcntFPcolFColor(1) = System.Drawing.Color.Black
+        CntFP863.mcntFPintF_FUNC(F終了) = True
+        CntFP863.mcntFPstrL_NAME(F終了) = "F1"
+        CntFP863.mcntFPstrB_NAME(F終了) = "戻る"
+        CntFP863.mcntFPcolBColor(F終了) = System.Drawing.Color.LightCoral
+        CntFP863.mcntFPcolFColor(F終了) = System.Drawing.Color.Black
 
         '   F5   表示      0
-        CntFP863.mcntFPintF_FUNC(5) = True
-        CntFP863.mcntFPstrL_NAME(5) = "F5"
-        CntFP863.mcntFPstrB_NAME(5) = "表示"
-        CntFP863.mcntFPcolBColor(5) = gColB表示
-        CntFP863.mcntFPcolFColor(5) = gColF表示
+        CntFP863.mcntFPintF_FUNC(F表示) = True
+        CntFP863.mcntFPstrL_NAME(F表示) = "F5"
+        CntFP863.mcntFPstrB_NAME(F表示) = "表示"
+        CntFP863.mcntFPcolBColor(F表示) = gColB表示
+        CntFP863.mcntFPcolFColor(F表示) = gColF表示
 
         '   F6   即印字    1      1
-        CntFP863.mcntFPintF_FUNC(6) = True
-        CntFP863.mcntFPstrL_NAME(6) = "F6"
-        CntFP863.mcntFPstrB_NAME(6) = "即印字"
-        CntFP863.mcntFPcolBColor(6) = gColB即印字
-        CntFP863.mcntFPcolFColor(6) = gColF即印字
+        CntFP863.mcntFPintF_FUNC(F即印字) = True
+        CntFP863.mcntFPstrL_NAME(F即印字) = "F6"
+        CntFP863.mcntFPstrB_NAME(F即印字) = "即印字"
+        CntFP863.mcntFPcolBColor(F即印字) = gColB即印字
+        CntFP863.mcntFPcolFColor(F即印字) = gColF即印字
 
         '   F7   ＰＤＦ    2      2
-        CntFP863.mcntFPintF_FUNC(7) = False
-        CntFP863.mcntFPstrL_NAME(7) = "F7"
-        CntFP863.mcntFPstrB_NAME(7) = "ＰＤＦ"
-        CntFP863.mcntFPcolBColor(7) = gColBＰＤＦ
-        CntFP863.mcntFPcolFColor(7) = gColFＰＤＦ
+        CntFP863.mcntFPintF_FUNC(FＰＤＦ) = False
+        CntFP863.mcntFPstrL_NAME(FＰＤＦ) = "F7"
+        CntFP863.mcntFPstrB_NAME(FＰＤＦ) = "ＰＤＦ"
+        CntFP863.mcntFPcolBColor(FＰＤＦ) = gColBＰＤＦ
+        CntFP863.mcntFPcolFColor(FＰＤＦ) = gColFＰＤＦ
 
         '   F12   検索 　  0
-        CntFP863.mcntFPintF_FUNC(12) = True
-        CntFP863.mcntFPstrL_NAME(12) = "F12"
-        CntFP863.mcntFPstrB_NAME(12) = "再検索"
-        CntFP863.mcntFPcolBColor(12) = gColB実行
-        CntFP863.mcntFPcolFColor(12) = gColF実行
+        CntFP863.mcntFPintF_FUNC(F実行) = True
+        CntFP863.mcntFPstrL_NAME(F実行) = "F12"
+        CntFP863.mcntFPstrB_NAME(F実行) = "再検索"
+        CntFP863.mcntFPcolBColor(F実行) = gColB実行
+        CntFP863.mcntFPcolFColor(F実行) = gColF実行
 
         CntFP863.cntsubFP_Disp(1)
 
@@ -259,23 +259,23 @@ Public Class FrmH1005FT_クレジット
 
         Select Case e
 
-            Case 1              '   F1:取消
+            Case F終了              '   F1:取消
                 ''戻る
                 DgvCredit.Visible = False
                 Me.Close()
 
-            Case 5
+            Case F表示
                 '   F5:表示
                 ''表示
                 gintPrintType = 1
                 frmPrintDemo.ShowDialog()   ' プレビュー表示
 
-            Case 6
+            Case F即印字
                 '   F6:即印字
                 gintPrintType = 2
                 frmPrintDemo.ShowDialog()
 
-            Case 7
+            Case FＰＤＦ
                 '   F7:PDF出力
                 lngRes = subPDFFile_Out()
 
@@ -286,7 +286,7 @@ Public Class FrmH1005FT_クレジット
                     frmPrintDemo.ShowDialog()
                 End If
 
-            Case 12
+            Case F実行
 
                 SearchAndShow()
 
