@@ -246,7 +246,7 @@ Public Class FrmH1005FT_クレジット
     End Sub
 
     ' ファンクション　キー
-    Private Sub CntFP86_cntFkey_Down(ByVal e As Integer) Handles CntFP863.cntFkey_Down
+    Private Sub CntFP863_cntFkey_Down(ByVal e As Integer) Handles CntFP863.cntFkey_Down
         Dim frmPrintDemo As mFrmRptPrint
         Dim PrintData As Rptクレジット
         Dim lngRes As Integer

@@ -134,7 +134,7 @@ Public Class FrmH1005FT_明細
     '****************************************************************
     '処理概要：ファンクションキーが押された時に呼ばれる
     '****************************************************************
-    Private Sub CntFP86_cntFkey_Down(e As Integer) Handles CntFP863.cntFkey_Down
+    Private Sub CntFP863_cntFkey_Down(e As Integer) Handles CntFP863.cntFkey_Down
         Dim frmRptPrintMW As mFrmRptPrint = Nothing
         Dim intPDFRet As Integer
         frmRptPrintMW = New mFrmRptPrint                                            'プリント制御画面

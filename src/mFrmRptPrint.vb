@@ -61,7 +61,7 @@ Public Class mFrmRptPrint
         End With
     End Sub
 
-    Private Sub mFrm売上明細_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub mFrmRptPrint_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The system date and document sequence number are fetched before any output, so each log
         ' line below carries this run's number.
         Call gobjCommDB.pfcGetSysdate()    'SYSTEM日付の取得
@@ -148,7 +148,7 @@ Public Class mFrmRptPrint
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub rptfrm売上明細_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub mFrmRptPrint_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' The buttons are added once the form is shown and the viewer toolbar exists; btn2 (print)
         ' goes before btn1 (exit).
         With Me
